@@ -68,7 +68,7 @@ Module SqlServer
 					sent += size
 				Loop
 			Loop
-		Catch ex As Exception
+		Catch
 		Finally
 			client.Close()
 		End Try
@@ -111,8 +111,9 @@ Module SqlServer
 							writer.Write(CByte(4))
 							writer.Write(CInt(value))
 						Else
-							writer.Write(CShort(value.ToString().Length * 2))
-							writer.Write(value.ToString().ToCharArray())
+							Dim text As String = value.ToString()
+							writer.Write(CShort(text.Length * 2))
+							writer.Write(text.ToCharArray())
 						End If
 					Next
 				Loop
