@@ -28,9 +28,7 @@ Partial Public Class Form1
 		Dim DS As DataSet
 		Dim DR As DataRelation
 
-		ConnectionString = "DATABASE=northwind;" _
-		 & "SERVER=localhost;" _
-		 & "UID=sa;"
+		ConnectionString = System.Configuration.ConfigurationManager.ConnectionStrings("Northwind").ConnectionString
 
 		SQLString = "SELECT employeeid, firstname, " _
 		 & "lastname, title, notes FROM employees"
