@@ -51,7 +51,7 @@ Partial Public Class Form1
 
 		DataSetText.Text = DS.GetXml()
 
-		'(2) Perform a DataSet-to-Recordset transform
+		' Perform a DataSet-to-Recordset transform
 		Dim xmlDoc As New XmlDataDocument(DS)
 		Dim xmlWriter As New XmlTextWriter("adorset.xml", Nothing)
 		xmlWriter.Formatting = Formatting.Indented
